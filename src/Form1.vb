@@ -70,9 +70,9 @@ Public Class Form1
 
         For i = 0 To lls - 1        '選択された数だけファイル操作
             FileName = ListBox1.Items(i)        'ListBoxからファイルを抜き出し
-            ' InStrRev counts from 1, so icx includes the backslash. For "C:\NC\A.NC" icx is 6,
-            ' FilePath is "C:\NC\" and sFileName is "A.NC".
-            icx = InStrRev(FileName, "\")
+            ' InStrRev counts from 1, so icx includes the folder separator ("\" on Windows, "/" under
+            ' Mono). For "C:\NC\A.NC" icx is 6, FilePath is "C:\NC\" and sFileName is "A.NC".
+            icx = InStrRev(FileName, IO.Path.DirectorySeparatorChar)
             FilePath = FileName.Substring(0, icx)
             sFileName = FileName.Substring(icx)
 
