@@ -50,8 +50,20 @@ Module TestHelper
         Return F
     End Function
 
-    Public Sub WriteNc(ByVal FileName As String, ByVal Text As String)
-        IO.File.WriteAllText(FileName, Text.Replace(vbCrLf, vbLf).Replace(vbLf, Environment.NewLine))
+    Public Sub WriteNc(ByVal FileName As String, ByVal ParamArray Lines() As String)
+        IO.File.WriteAllLines(FileName, Lines)
+    End Sub
+
+    ''' <summary>
+    ''' Lists the files as Select File would and presses START.
+    ''' </summary>
+    Public Sub StartOn(ByVal F As Form1, ByVal ParamArray FileNames() As String)
+        Dim n As String
+        F.ListBox1.Items.Clear()
+        For Each n In FileNames
+            F.ListBox1.Items.Add(IO.Path.GetFullPath(n))
+        Next
+        F.BtnStart.PerformClick()
     End Sub
 
     Private Sub Tmr_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Tmr.Tick
