@@ -8,7 +8,7 @@
 Module TestHelper
     Public Msgs As New List(Of String)
     Public PickNames As String
-    Public TopDir As String
+    Private TopDir As String
     Private WithEvents Tmr As Timer
 
     ''' <summary>
@@ -28,10 +28,11 @@ Module TestHelper
     End Function
 
     ''' <summary>
-    ''' Starts the timer on the test's own thread, where the modal windows run.
+    ''' Starts the timer once a test, on the test's own thread, where the modal windows run.
     ''' </summary>
     Public Sub Answer()
         Msgs.Clear()
+        If Tmr IsNot Nothing Then Exit Sub
         Tmr = New Timer
         Tmr.Interval = 50
         Tmr.Start()
@@ -39,6 +40,7 @@ Module TestHelper
 
     Public Sub DropFolder()
         If Tmr IsNot Nothing Then Tmr.Stop()
+        Tmr = Nothing
         Environment.CurrentDirectory = IO.Path.GetTempPath()
         IO.Directory.Delete(TopDir, True)
     End Sub
@@ -68,8 +70,6 @@ Module TestHelper
 
     Private Sub Tmr_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Tmr.Tick
         Dim Open As New List(Of Form)
-        For Each f As Form In Application.OpenForms
-            Next
         For Each f As Form In Application.OpenForms
             Open.Add(f)
         Next
