@@ -144,7 +144,7 @@ Public Class Form1
 
         For icx = 0 To ListBox2.Items.Count - 1
             StrLine = ListBox2.Items(icx)
-            If CChar(StrLine.Substring(0, 1)) <> "(" Then
+            If Not StrLine.StartsWith("(") Then
                 StrLineSave = Tka62x(StrLine)
                 Tka62(0.001, StrLine)
                 If igx(17) = 1 Then
@@ -156,10 +156,10 @@ Public Class Form1
                                 movf(3, Pmd, Our)
                                 movf(3, out, Pmd)
                                 n = icx + 1
-                                Do
+                                Do While n < ListBox2.Items.Count
                                     StrLine = ListBox2.Items(n)
                                     Tka62(0.001, StrLine)
-                                    If igx(18) = 1 Then     'X Y 発見
+                                    If igx(18) = 1 And Not StrLine.StartsWith("(") Then     'X Y 発見
                                         If igx(1) = 2 Then    'G42
                                             Start.X = -out(5)
                                             Start.Y = out(4)

@@ -1,7 +1,7 @@
 Public Class Form1Tests
     Implements IDisposable
     Private NcDir As String
-    Private Shared ReadOnly Part() As String = {"%", "O0001", "(SAMPLE PART)", "G90G00X0Y0", "G41G01X10000Y0D01F500", "Y10000", "X0", "G40X-5000Y-5000", "Y5000", "M30", "%"}
+    Private Shared ReadOnly Part() As String = {"%", "O0001", "(SAMPLE PART)", "G90G00X0Y0", "G41G01X10000Y0D01F500", "(X SIDE)", "Y10000", "X0", "G40X-5000Y-5000", "Y5000", "M30", "%"}
 
     Public Sub New()
         NcDir = NewFolder()
@@ -30,12 +30,12 @@ Public Class Form1Tests
 
     <Fact>
     Public Sub StartConvertsEveryListedFileToHundredths()
-        WriteNc("A.NC", "%", "(X12345 Y.5)", "N10G01X12345Y.5F500", "G02U1000V-2000W3000K4000R1.25", "M30")
+        WriteNc("A.NC", "%", "", "(X12345 Y.5)", "N10G01X12345Y.5F500", "G02U1000V-2000W3000K4000R1.25", "M30")
         WriteNc("B.NC", "G00Z-1000")
         Dim F As Form1 = OpenForm1()
         F.TextAdd.Text = "NEW"
         StartOn(F, "A.NC", "B.NC")
-        Assert.Equal(New String() {"%", "(X12345 Y.5)", "N10G01X1235Y50F500", "G02U100V-200W300K400R125", "M30"}, IO.File.ReadAllLines("A.NC.NEW"))
+        Assert.Equal(New String() {"%", "", "(X12345 Y.5)", "N10G01X1235Y50F500", "G02U100V-200W300K400R125", "M30"}, IO.File.ReadAllLines("A.NC.NEW"))
         Assert.Equal(New String() {"G00Z-100"}, IO.File.ReadAllLines("B.NC.NEW"))
         Assert.Equal(New String() {"Finished!"}, Msgs)
         F.Close()
@@ -47,11 +47,11 @@ Public Class Form1Tests
         Dim F As Form1 = OpenForm1()
         F.TextAdd.Text = "NEW"
         StartOn(F, "A.NC")
-        Assert.Equal(New String() {"%", "O0001", "(SAMPLE PART)", "G90G00X0Y0", "G41G01X1000Y0D01F500I0J1000", "Y1000", "G39I-1000J0", "X0", "G40X-500Y-500", "Y500", "M30", "%"}, IO.File.ReadAllLines("A.NC.NEW"))
+        Assert.Equal(New String() {"%", "O0001", "(SAMPLE PART)", "G90G00X0Y0", "G41G01X1000Y0D01F500I0J1000", "(X SIDE)", "Y1000", "G39I-1000J0", "X0", "G40X-500Y-500", "Y500", "M30", "%"}, IO.File.ReadAllLines("A.NC.NEW"))
         F.CheckIJ.Checked = False
         F.CheckG39.Checked = False
         StartOn(F, "A.NC")
-        Assert.Equal(New String() {"%", "O0001", "(SAMPLE PART)", "G90G00X0Y0", "G41G01X1000Y0D01F500", "Y1000", "X0", "G40X-500Y-500", "Y500", "M30", "%"}, IO.File.ReadAllLines("A.NC.NEW"))
+        Assert.Equal(New String() {"%", "O0001", "(SAMPLE PART)", "G90G00X0Y0", "G41G01X1000Y0D01F500", "(X SIDE)", "Y1000", "X0", "G40X-500Y-500", "Y500", "M30", "%"}, IO.File.ReadAllLines("A.NC.NEW"))
         F.Close()
     End Sub
 
