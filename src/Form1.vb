@@ -18,7 +18,7 @@ Public Class Form1
     End Sub
 
     Private Sub BtnStart_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnStart.Click
-        Dim i, n, lls, llm, icx, flen As Integer
+        Dim i, n, lls, icx As Integer
         Dim FileName, sFileName, StrLine, AddStr, FilePath, TFileName As String
         Dim ADD As Integer
         Dim SR As System.IO.StreamReader
@@ -127,7 +127,7 @@ Public Class Form1
     ''' </summary>
     Private Sub Henshu()    '書き込みASC２バイト変換
         Dim lm, icx, n As Integer
-        Dim StrLine, StrLineSave, CrLine As String
+        Dim StrLine, StrLineSave As String
         Dim Our(3) As Double
         Dim Start As New Pnt
         Dim Endp As New Pnt
@@ -206,7 +206,7 @@ Public Class Form1
                             tStart = Start.Init
                             tEndp = Endp.Init
                             av = Math.Abs(tStart / tEndp)
-                            If Math.Abs(av) > 0.01 Then
+                            If av > 0.01 Then
                                 If AddG39 = True Then
                                     tEndp = 100 * Endp
                                     ' The ";" makes BtnStart_Click write the G39 block as its own
@@ -237,7 +237,7 @@ Public Class Form1
     ''' Returns the number after the letter at icx in hundredths, as text. icx is passed by
     ''' reference and ends on the first character that is not part of the number, or on ncLen.
     ''' </summary>
-    Private Function xyzijr2(ByVal StrLIne As String, ByVal ncLen As Integer, ByRef icx As Integer) As String
+    Private Function xyzijr2(ByVal StrLine As String, ByVal ncLen As Integer, ByRef icx As Integer) As String
       Dim ndt, lk As Integer
       Dim plus As Double = 1
       Dim ilen As Double = 10
@@ -246,7 +246,7 @@ Public Class Form1
       Do
         icx = icx + 1
         If icx >= ncLen Then Exit Do
-        ndt = Asc(StrLIne.Substring(icx, 1))
+        ndt = Asc(StrLine.Substring(icx, 1))
         ' A minus sign anywhere in the number makes it negative, and a later plus sign cancels it.
         If ndt = AscW("-") Then
           plus = -1
@@ -318,8 +318,7 @@ Public Class Form1
         If lk = 1 Then
           ' xyzijr2 moves i past the number and leaves it on the first character after it, which
           ' this loop then copies as normal, so this branch must not add 1.
-          Dim Line As String = xyzijr2(StrLine, ncLen, i)
-          Tka62x = Tka62x & Line
+          Tka62x = Tka62x & xyzijr2(StrLine, ncLen, i)
         Else
           i = i + 1
         End If
