@@ -128,7 +128,7 @@ Public Class Form1
     Private Sub Henshu()    '書き込みASC２バイト変換
         Dim lm, icx, n As Integer
         Dim StrLine, StrLineSave As String
-        Dim Our(3) As Double
+        Dim PmdSave(3) As Double
         Dim Start As New Pnt
         Dim Endp As New Pnt
         Dim aEndp As Pnt
@@ -153,7 +153,7 @@ Public Class Form1
                     If Math.Abs(Pmd(1) - out(1)) >= 0.01 Or Math.Abs(Pmd(2) - out(2)) >= 0.01 Or Math.Abs(Pmd(3) - out(3)) >= 0.01 Then
                         If igx(3) = 41 Or igx(3) = 42 Then  '円の書込終了
                             If out(4) = 0 And out(5) = 0 Then 'IJ無し発見
-                                movf(3, Pmd, Our)
+                                movf(3, Pmd, PmdSave)
                                 movf(3, out, Pmd)
                                 n = icx + 1
                                 Do While n < ListBox2.Items.Count
@@ -179,7 +179,7 @@ Public Class Form1
                                         n = n + 1
                                     End If
                                 Loop
-                                movf(3, Our, Pmd)
+                                movf(3, PmdSave, Pmd)
                             Else
                                 Start.X = out(4)
                                 Start.Y = out(5)
