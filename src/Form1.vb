@@ -1,6 +1,4 @@
 Option Strict Off
-Imports System.IO.StreamReader
-Imports System.IO.StreamWriter
 
 Public Class Form1
     Private Sub BtnSelect_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnSelect.Click
